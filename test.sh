@@ -1,0 +1,7 @@
+#!/bin/bash
+# Builds every project, then runs all tests under Mono and Xvfb.
+set -e
+cd "$(dirname "$0")"
+for p in stubs/powershell tests; do dotnet build -nologo -v q "$p"; done
+cd tests/bin/Debug/net48
+MONO_IOMAP=all temp=/tmp xvfb-run -a mono xunit.console.exe Tests.dll -parallel none
