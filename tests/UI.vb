@@ -25,6 +25,14 @@ Module UI
         Return seen
     End Function
 
+    ''' <summary>Lets the forms work until done, for three seconds at most.</summary>
+    Sub WaitFor(done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(3)
+        While Not done() AndAlso Now < until
+            Application.DoEvents()
+        End While
+    End Sub
+
     ''' <summary>Presses the button with this text on the form.</summary>
     Sub Press(f As Control, text As String)
         For Each c As Control In f.Controls
@@ -42,8 +50,14 @@ Module UI
         Return If(p IsNot Nothing, p.GetValue(o), o.GetType.GetField(name, Any).GetValue(o))
     End Function
 
-    ''' <summary>Calls an event handler of the form, as the control's event does.</summary>
-    Sub Raise(o As Object, handler As String)
-        o.GetType.GetMethod(handler, Any).Invoke(o, {Nothing, EventArgs.Empty})
+    ''' <summary>Calls a method of the form that the program keeps private: an event handler by default.</summary>
+    Function Raise(o As Object, name As String, ParamArray args As Object()) As Object
+        Dim m As MethodInfo = o.GetType.GetMethod(name, Any)
+        Return m.Invoke(o, If(args.Length > 0 OrElse m.GetParameters.Length = 0, args, {Nothing, EventArgs.Empty}))
+    End Function
+
+    ''' <summary>Presses a key (with its modifiers) in the control.</summary>
+    Sub Send(c As Control, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Any).Invoke(c, {New KeyEventArgs(key)})
     End Sub
 End Module
