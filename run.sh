@@ -11,6 +11,7 @@ if [ "$program" = HotkeyManager ]; then
     Microsoft.Win32.Registry.SetValue(key, "CurrentMajorVersionNumber", 10);
     Microsoft.Win32.Registry.SetValue(key, "CurrentBuildNumber", "19045");'
   exe=001_HotkeyManager/src/bin/Debug/net48/HotkeyManager.exe
+  export LD_PRELOAD=$PWD/001_HotkeyManager/src/bin/Debug/net48/libUser32.so
 else
   exe=002_MicrosoftEdgeManager/src/bin/Debug/net48/MicrosoftEdgeManager.exe
 fi

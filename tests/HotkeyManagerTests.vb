@@ -3,17 +3,28 @@ Imports HotkeyManager
 Imports W10MPCL
 Imports Xunit
 
-Public Class HotkeyManagerTests
+Partial Public Class HotkeyManagerTests
+    Implements IDisposable
+    Private ReadOnly Forms As New List(Of frmMain)
+
     Public Sub New()
         Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
         MinToTray = False
     End Sub
 
+    ''' <summary>Frees the hotkeys of the test's forms, as closing them does.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As frmMain In Forms
+            Raise(frm, "frmMain_FormClosing", frm, New FormClosingEventArgs(CloseReason.UserClosing, False))
+        Next
+    End Sub
+
     ''' <summary>frmMain as its Load leaves it behind the licence check, built without that Load.</summary>
-    Shared Function NewMain() As frmMain
+    Function NewMain() As frmMain
         Dim frm As New frmMain
         RemoveHandler frm.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), frm, "frmMain_Load"), EventHandler)
         frmHotkey.objFrmMain = frm
+        Forms.Add(frm)
         Return frm
     End Function
 
@@ -39,6 +50,8 @@ Public Class HotkeyManagerTests
     <Fact>
     Sub ControlStatusFollowsTheSelectedRow()
         Dim frm As frmMain = NewMain()
+        Raise(frm, "SetDPIScale")
+        Assert.NotNull(Part(frm, "biAddWindowsApp").Image)
         Raise(frm, "SetControlStatus")
         Assert.False(Part(frm, "biRemoveAll").Enabled)
         Assert.False(Part(frm, "gbEdit").Enabled)

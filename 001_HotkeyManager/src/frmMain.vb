@@ -606,14 +606,15 @@ Public Class frmMain
                 row.Cells(colHotkeyTB.Index).Value = tbHotkey.Text
                 '改变原来已注册的热键
                 If blnChangeHotkey Then
-                    ' Disabled rows have nothing registered, so for them only the text changes.
+                    ' NewKeyCode holds whatever the last hotkey dialog set. Disabled rows have nothing
+                    ' registered, so for them only the text and the key code change.
+                    row.Cells(colKeyCodeTB.Index).Value = NewKeyCode
                     If row.Cells(colStatusTB.Index).Value = str1 Then
                         Dim HotkeyID As Integer = Convert.ToInt32(row.Cells(colHotkeyIDTB.Index).Value)
                         ' The same ID is reused, so the old binding is released before the new one
-                        ' is registered. NewKeyCode holds whatever the last hotkey dialog set.
+                        ' is registered.
                         UnregisterHotKey(Me.Handle, HotkeyID)
                         Application.DoEvents()
-                        row.Cells(colKeyCodeTB.Index).Value = NewKeyCode
                         Dim modifier As Integer = GetModifiers(Convert.ToString(row.Cells(colHotkeyTB.Index).Value))
                         RegisterHotKey(Me.Handle, HotkeyID, modifier, NewKeyCode)
                     End If
