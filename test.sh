@@ -4,4 +4,4 @@ set -e
 cd "$(dirname "$0")"
 for p in stubs/powershell tests; do dotnet build -nologo -v q "$p"; done
 cd tests/bin/Debug/net48
-MONO_IOMAP=all temp=/tmp xvfb-run -a bash -c 'openbox & LD_PRELOAD=$PWD/libUser32.so mono xunit.console.exe Tests.dll -parallel none -noshadow'
+MONO_IOMAP=all temp=/tmp LD_PRELOAD=$PWD/libUser32.so xvfb-run -a mono xunit.console.exe Tests.dll -parallel none -noshadow

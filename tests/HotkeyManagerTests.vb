@@ -1,3 +1,4 @@
+Imports System.Threading
 Imports Microsoft.Win32
 Imports HotkeyManager
 Imports W10MPCL
@@ -105,18 +106,26 @@ Partial Public Class HotkeyManagerTests
     <Fact>
     Sub MinimizingHidesToTrayAndShowRestoresTheState()
         MinToTray = True
-        Dim frm As frmMain = NewMain()
-        frm.Show()
-        frm.WindowState = FormWindowState.Minimized
-        WaitFor(Function() Not frm.Visible)
-        Assert.False(frm.Visible)
-        Assert.True(CType(Part(frm, "NotifyIcon1"), NotifyIcon).Visible)
-        CType(Part(frm, "mniShow"), ToolStripMenuItem).PerformClick()
-        WaitFor(Function() False)
-        ' Mono, unlike Windows, raises Resize while it shows a minimized window, so the form hides again there.
-        Assert.Equal(FormWindowState.Normal, frm.WindowState)
-        Assert.False(CType(Part(frm, "NotifyIcon1"), NotifyIcon).Visible)
-        frm.Dispose()
+        ' Only a window manager minimizes a window.
+        Dim wm As Process = Process.Start("openbox")
+        Try
+            Thread.Sleep(1000)
+            Dim frm As frmMain = NewMain()
+            frm.Show()
+            frm.WindowState = FormWindowState.Minimized
+            WaitFor(Function() Not frm.Visible)
+            Assert.False(frm.Visible)
+            Assert.True(CType(Part(frm, "NotifyIcon1"), NotifyIcon).Visible)
+            CType(Part(frm, "mniShow"), ToolStripMenuItem).PerformClick()
+            WaitFor(Function() False)
+            ' Mono, unlike Windows, raises Resize while it shows a minimized window, so the form hides again there.
+            Assert.Equal(FormWindowState.Normal, frm.WindowState)
+            Assert.False(CType(Part(frm, "NotifyIcon1"), NotifyIcon).Visible)
+            frm.Dispose()
+        Finally
+            wm.Kill()
+            wm.WaitForExit()
+        End Try
     End Sub
 
     <Fact>

@@ -337,7 +337,7 @@ Public Class frmMain
                 Dim strIconPath As String = strTmp.Split("$")(3)
                 Dim strArg As String = strTmp.Split("$")(4)
 
-                AddDataToGridView(strTitle, strPath, strIconPath, strArg, strIconIndex)
+                AddDataToGridView(strTitle, strPath, strIconPath, strIconIndex, strArg)
             End If
 
             IO.File.Delete(strTmpFile)
