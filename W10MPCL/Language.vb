@@ -20,15 +20,23 @@ Public Module Language
         End Get
     End Property
 
+    Private strLoadedFile As String '已读入 Texts 的语言文件
+    Private ReadOnly Texts As New Dictionary(Of String, String)
+
     Private Function LangText(Number As Integer, Existing As String) As String
         Dim strFile As String = Path.Combine(Path.GetDirectoryName(GetType(Language).Assembly.Location), "Lang", CurrentLanguage & ".txt")
-        If File.Exists(strFile) Then
-            For Each strLine As String In File.ReadAllLines(strFile)
-                Dim i As Integer = strLine.IndexOf("=")
-                If i > 0 AndAlso strLine.Substring(0, i) = Number.ToString Then Return strLine.Substring(i + 1)
-            Next
+        If strFile <> strLoadedFile Then
+            Texts.Clear()
+            If File.Exists(strFile) Then
+                For Each strLine As String In File.ReadAllLines(strFile)
+                    Dim i As Integer = strLine.IndexOf("=")
+                    If i > 0 Then Texts(strLine.Substring(0, i)) = strLine.Substring(i + 1)
+                Next
+            End If
+            strLoadedFile = strFile
         End If
-        Return Existing
+        Dim strText As String = Nothing
+        Return If(Texts.TryGetValue(Number.ToString, strText), strText, Existing)
     End Function
 
     ''' <summary>
