@@ -12,6 +12,13 @@ Partial Public Class HotkeyManagerTests
         user.WaitForExit()
     End Sub
 
+    ''' <summary>The helper cancelled: no row, no temp file.</summary>
+    Sub CancelAddsNothing(frm As frmMain, button As String, window As String)
+        AddFrom(frm, button, window, "Escape")
+        Assert.Equal(0, Grid(frm).Rows.Count)
+        Assert.False(File.Exists(TmpFile))
+    End Sub
+
     Function Row(frm As frmMain) As String()
         Return Grid(frm).Rows(0).Cells.Cast(Of DataGridViewCell).Skip(1).Select(Function(c) CStr(c.Value)).ToArray
     End Function
@@ -22,9 +29,7 @@ Partial Public Class HotkeyManagerTests
         Dim link As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Temp, "Microsoft", "Windows", "Start Menu", "Programs", "Tools")).FullName, "Editor.lnk")
         File.WriteAllText(link, "")
         Dim frm As frmMain = NewMain()
-        AddFrom(frm, "biAddStartMenu_Click", "Add Start Menu Hotkey", "Escape")
-        Assert.Equal(0, Grid(frm).Rows.Count)
-        Assert.False(File.Exists(TmpFile))
+        CancelAddsNothing(frm, "biAddStartMenu_Click", "Add Start Menu Hotkey")
 
         AddFrom(frm, "biAddStartMenu_Click", "Add Start Menu Hotkey", "Return")
         Assert.Equal({"Editor", "Ctrl+F10", "Enabled", link}, Row(frm).Take(4))
@@ -36,9 +41,7 @@ Partial Public Class HotkeyManagerTests
     Sub AddUtilityHotkey()
         Environment.SetEnvironmentVariable("windir", "C:\Windows")
         Dim frm As frmMain = NewMain()
-        AddFrom(frm, "biAddUtility_Click", "Add Utility Hotkey", "Escape")
-        Assert.Equal(0, Grid(frm).Rows.Count)
-        Assert.False(File.Exists(TmpFile))
+        CancelAddsNothing(frm, "biAddUtility_Click", "Add Utility Hotkey")
 
         AddFrom(frm, "biAddUtility_Click", "Add Utility Hotkey", "Down Down Return")
         Assert.Equal({"Device Manager", "Ctrl+F10", "Enabled", "C:\Windows\System32\mmc.exe", "devmgmt.msc", "C:\Windows\System32\devmgr.dll", "0"}, Row(frm).Take(7))
@@ -50,9 +53,7 @@ Partial Public Class HotkeyManagerTests
         Directory.CreateDirectory(Path.Combine(Temp, "Packages", "Microsoft.WindowsCalculator_8wekyb3d8bbwe"))
         Environment.SetEnvironmentVariable("windir", "C:\Windows")
         Dim frm As frmMain = NewMain()
-        AddFrom(frm, "biAddWindowsApp_Click", "Add Windows App Hotkey", "Escape")
-        Assert.Equal(0, Grid(frm).Rows.Count)
-        Assert.False(File.Exists(TmpFile))
+        CancelAddsNothing(frm, "biAddWindowsApp_Click", "Add Windows App Hotkey")
 
         AddFrom(frm, "biAddWindowsApp_Click", "Add Windows App Hotkey", "Return")
         Assert.Equal({"Microsoft.WindowsCalculator", "Ctrl+F10", "Enabled", "C:\Windows\explorer.exe", "shell:AppsFolder\Microsoft.WindowsCalculator_8wekyb3d8bbwe!App"}, Row(frm).Take(5))
