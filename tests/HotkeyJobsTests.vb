@@ -82,7 +82,8 @@ Partial Public Class HotkeyManagerTests
         File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$@"" >> " & out & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         Grid(frm).Rows.Add(Nothing, "Run", "Ctrl+F1", "Enabled", script, "one two", "", "0", "49999", "112")
-        For Each id As Integer In {49998, 49999}
+        Grid(frm).Rows.Add(Nothing, "Moved", "Ctrl+F2", "Enabled", Path.Combine(Temp, "gone.sh"), "", "", "0", "49997", "113")
+        For Each id As Integer In {49997, 49998, 49999}
             Dim m As Message = Message.Create(frm.Handle, &H312, New IntPtr(id), IntPtr.Zero)
             Raise(frm, "WndProc", m)
         Next
@@ -133,6 +134,14 @@ Partial Public Class HotkeyManagerTests
         Raise(frm, "biEnable_Click")
         Assert.True(Taken(CtrlShift, F12))
         Assert.False(Taken(Alt, F11))
+
+        ' A combination that another program holds leaves the row disabled.
+        RegisterHotKey(New IntPtr(-1), 2, Alt, F11)
+        Answering(Sub() Raise(frm, "tbHotkey_MouseClick", Nothing, click), Answer(Keys.F11 Or Keys.Alt))
+        Raise(frm, "btnSave_Click")
+        UnregisterHotKey(New IntPtr(-1), 2)
+        Assert.Equal({"Disabled"}, Saved(2))
+        Assert.True(Part(frm, "biEnable").Enabled)
     End Sub
 
     <Fact>

@@ -94,12 +94,14 @@ Public Class frmMain
             Else
                 strItem(2) = str2
             End If
-            ' Only enabled rows get a fresh atom and registration, which replaces the ID stored
-            ' from the last session. Disabled rows keep their stored ID unregistered, and biEnable
-            ' later registers that same ID.
+            ' Every row gets a fresh atom, which replaces the ID stored from the last session, whose
+            ' atom was deleted at close. Enabled rows are registered again; one whose combination
+            ' can't be registered is shown disabled. biEnable later registers a disabled row's ID.
             If strItem(2) = str1 Then
                 strItem(7) = AddAtomRegisterHotkey(strItem(1), strItem(8))
+                If strItem(7) = "0" Then strItem(2) = str2
             End If
+            If strItem(2) = str2 Then strItem(7) = GlobalAddAtom(Guid.NewGuid.ToString)
             WriteRowToDataGridView(strItem)
         Next
 
@@ -130,7 +132,10 @@ Public Class frmMain
                     Dim proc As New Process
                     proc.StartInfo.FileName = Convert.ToString(row.Cells(colPathTB.Index).Value)
                     proc.StartInfo.Arguments = Convert.ToString(row.Cells(colArgTB.Index).Value)
-                    proc.Start()
+                    Try
+                        proc.Start()
+                    Catch ex As Exception
+                    End Try
                 End If
             Next
         End If
@@ -612,11 +617,15 @@ Public Class frmMain
                     If row.Cells(colStatusTB.Index).Value = str1 Then
                         Dim HotkeyID As Integer = Convert.ToInt32(row.Cells(colHotkeyIDTB.Index).Value)
                         ' The same ID is reused, so the old binding is released before the new one
-                        ' is registered.
+                        ' is registered. A combination that can't be registered leaves the row disabled.
                         UnregisterHotKey(Me.Handle, HotkeyID)
                         Application.DoEvents()
                         Dim modifier As Integer = GetModifiers(Convert.ToString(row.Cells(colHotkeyTB.Index).Value))
-                        RegisterHotKey(Me.Handle, HotkeyID, modifier, NewKeyCode)
+                        If RegisterHotKey(Me.Handle, HotkeyID, modifier, NewKeyCode) = 0 Then
+                            row.Cells(colStatusTB.Index).Value = str2
+                            row.DefaultCellStyle.ForeColor = DisabledColor
+                            SetControlStatus()
+                        End If
                     End If
                 End If
                 WriteHotkeyItemsToRegistry() '更新注册表hotkey数据
@@ -653,7 +662,8 @@ Public Class frmMain
         Try
             ' A fresh GUID string on each call adds a new global atom, so every hotkey gets its
             ' own ID and no two rows share one. The atom value is the ID given to RegisterHotKey.
-            ' A 0 from either step makes the function return 0.
+            ' A 0 from either step makes the function return 0; the atom of a failed registration
+            ' is deleted again.
             Dim g As Guid = Guid.NewGuid
             Dim HotkeyID As Integer = GlobalAddAtom(g.ToString)
             If Not HotkeyID = 0 Then
@@ -661,6 +671,7 @@ Public Class frmMain
                 If RegisterHotKey(Me.Handle, HotkeyID, modifier, KeyCode) Then
                     Return HotkeyID
                 End If
+                GlobalDeleteAtom(CUShort(HotkeyID))
             End If
         Catch ex As Exception
         End Try
