@@ -1,6 +1,6 @@
 Public Class Powershell
     ''' <summary>
-    ''' 用 powershell.exe 运行脚本（不显示窗口），并等待其结束
+    ''' 用 powershell.exe 运行脚本（不显示窗口），并等待其结束；脚本失败时抛出异常
     ''' </summary>
     Public Shared Sub RunPowershellScript(Script As String)
         Dim proc As New Process
@@ -10,5 +10,6 @@ Public Class Powershell
         proc.StartInfo.CreateNoWindow = True
         proc.Start()
         proc.WaitForExit()
+        If proc.ExitCode <> 0 Then Throw New Exception("powershell.exe " & proc.ExitCode & ": " & Script)
     End Sub
 End Class

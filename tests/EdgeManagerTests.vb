@@ -68,7 +68,7 @@ Public Class EdgeManagerTests
         Dim shown As List(Of Form) = Answering(Sub() Raise(frm, "btnXResetAll_Click"), Sub(f) f.DialogResult = DialogResult.Yes)
         Dim lines As String() = File.ReadAllLines(log)
         Assert.Equal(2, lines.Length)
-        Assert.Contains("Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy", lines(0))
+        Assert.Contains("Remove-Item $env:LOCALAPPDATA\Packages\Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy ", lines(0))
         Assert.Contains("Remove-AppxPackage", lines(1))
         Assert.Equal(2, shown.Count)
     End Sub

@@ -31,7 +31,7 @@ Public Class frmProperty2
             ' Lets the wait cursor paint before the scripts block the UI thread.
             Application.DoEvents()
             arrStr = New ArrayList
-            arrStr.Add("Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy")
+            arrStr.Add("Remove-Item $env:LOCALAPPDATA\Packages\Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy -Recurse -Force")
             arrStr.Add("Remove-AppxPackage (Get-AppxPackage *Microsoft.MicrosoftEdge* -AllUsers).PackageFullName")
             Try
                 For Each psScript As String In arrStr
@@ -42,8 +42,9 @@ Public Class frmProperty2
                 MessageBox.Show(Me, "恭喜您，操作已完成。请妥善保存重要数据，然后注销本操作系统或重启。",
                                 My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
+                MessageBox.Show(Me, ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            ' Reached even when a script throws, because the exception is swallowed above.
+            ' Reached even when a script fails, after its error is shown.
             Me.UseWaitCursor = False
         End If
     End Sub
