@@ -10,10 +10,10 @@ if [ "$program" = HotkeyManager ]; then
   csharp -e 'var key = @"HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion";
     Microsoft.Win32.Registry.SetValue(key, "CurrentMajorVersionNumber", 10);
     Microsoft.Win32.Registry.SetValue(key, "CurrentBuildNumber", "19045");'
-  exe=001_HotkeyManager/src/bin/Debug/net48/HotkeyManager.exe
-  export LD_PRELOAD=$PWD/001_HotkeyManager/src/bin/Debug/net48/libUser32.so
+  exe=HotkeyManager/src/bin/Debug/net48/HotkeyManager.exe
+  export LD_PRELOAD=$PWD/HotkeyManager/src/bin/Debug/net48/libUser32.so
 else
-  exe=002_MicrosoftEdgeManager/src/bin/Debug/net48/MicrosoftEdgeManager.exe
+  exe=MicrosoftEdgeManager/src/bin/Debug/net48/MicrosoftEdgeManager.exe
 fi
 export PATH=$PWD/stubs/powershell/bin/Debug/net48:$PATH LOCALAPPDATA=${LOCALAPPDATA:-$HOME/.local/share} temp=${temp:-/tmp} MONO_IOMAP=all
 xvfb-run -a -s "-screen 0 1024x768x24" bash -c 'openbox & exec mono "$0" "$@"' "$exe" "$@"
