@@ -137,7 +137,7 @@ Partial Public Class HotkeyManagerTests
             Assert.Equal("热键管理器", AppTitle)
             Assert.Equal("添加文件热键", Part(frm, "biAddFile").Text)
             Assert.Equal("状态", Part(frm, "colStatusTB").HeaderText)
-            Assert.Equal("已禁用", Part(frm, "str2"))
+            Assert.Equal("已禁用", Part(frm, "strDisabled"))
         Finally
             Registry.CurrentUser.DeleteSubKeyTree("Software\W10MPCL", False)
             AppTitle = "Hotkey Manager"

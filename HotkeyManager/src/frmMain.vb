@@ -7,10 +7,10 @@ Imports System.ComponentModel
 
 
 Public Class frmMain
-    Private str1 As String = "Enabled"
-    Private str2 As String = "Disabled"
-    Private str3 As String = "This action will remove this hotkey item. Do you <b>really want</b> to remove?"
-    Private str4 As String = "This action will remove all hotkey items. Do you <b>really want</b> to remove?"
+    Private strEnabled As String = "Enabled"
+    Private strDisabled As String = "Disabled"
+    Private strRemoveConfirm As String = "This action will remove this hotkey item. Do you <b>really want</b> to remove?"
+    Private strRemoveAllConfirm As String = "This action will remove all hotkey items. Do you <b>really want</b> to remove?"
 
 
     Public NewHotKeys As String
@@ -86,22 +86,22 @@ Public Class frmMain
             Next
 
             ' The store keeps the literal English words "Enabled" and "Disabled", but the grid
-            ' shows str1 and str2, which MultiLanguage may have translated.
+            ' shows strEnabled and strDisabled, which MultiLanguage may have translated.
             ' WriteHotkeyItemsToRegistry maps them back, so checks inside the grid must compare
-            ' against str1 and str2.
+            ' against strEnabled and strDisabled.
             If strItem(2) = "Enabled" Then
-                strItem(2) = str1
+                strItem(2) = strEnabled
             Else
-                strItem(2) = str2
+                strItem(2) = strDisabled
             End If
             ' Every row gets a fresh atom, which replaces the ID stored from the last session, whose
             ' atom was deleted at close. Enabled rows are registered again; one whose combination
             ' can't be registered is shown disabled. biEnable later registers a disabled row's ID.
-            If strItem(2) = str1 Then
+            If strItem(2) = strEnabled Then
                 strItem(7) = AddAtomRegisterHotkey(strItem(1), strItem(8))
-                If strItem(7) = "0" Then strItem(2) = str2
+                If strItem(7) = "0" Then strItem(2) = strDisabled
             End If
-            If strItem(2) = str2 Then strItem(7) = GlobalAddAtom(Guid.NewGuid.ToString)
+            If strItem(2) = strDisabled Then strItem(7) = GlobalAddAtom(Guid.NewGuid.ToString)
             WriteRowToDataGridView(strItem)
         Next
 
@@ -211,12 +211,12 @@ Public Class frmMain
             ComponentUpdateLangText(mniShow, 1613)
             ComponentUpdateLangText(mniClose, 5)
 
-            ' str1 and str2 change only for languages other than en_US, so the status text in the
-            ' grid may differ from the stored words.
-            StringUpdateLangText(str1, 943)
-            StringUpdateLangText(str2, 484)
-            StringUpdateLangText(str3, 944)
-            StringUpdateLangText(str4, 1510)
+            ' strEnabled and strDisabled change only for languages other than en_US, so the status
+            ' text in the grid may differ from the stored words.
+            StringUpdateLangText(strEnabled, 943)
+            StringUpdateLangText(strDisabled, 484)
+            StringUpdateLangText(strRemoveConfirm, 944)
+            StringUpdateLangText(strRemoveAllConfirm, 1510)
         End If
     End Sub
 
@@ -411,22 +411,22 @@ Public Class frmMain
 
             If NewHotKeys = "" Then Exit Sub
 
-            Dim str(8) As String
-            str(0) = DisplayName
-            str(1) = NewHotKeys
-            str(2) = str1
-            str(3) = FileFolderPath
-            str(4) = Arg
-            str(5) = IconPath
-            str(6) = IconIndex
-            str(7) = AddAtomRegisterHotkey(NewHotKeys, NewKeyCode)
+            Dim strItem(8) As String
+            strItem(0) = DisplayName
+            strItem(1) = NewHotKeys
+            strItem(2) = strEnabled
+            strItem(3) = FileFolderPath
+            strItem(4) = Arg
+            strItem(5) = IconPath
+            strItem(6) = IconIndex
+            strItem(7) = AddAtomRegisterHotkey(NewHotKeys, NewKeyCode)
             ' 0 means the atom or the registration failed, for example when the combination is
             ' already registered elsewhere. Exit Sub leaves before the save below, so nothing is
             ' added.
-            If str(7) = 0 Then Exit Sub
-            str(8) = NewKeyCode
+            If strItem(7) = 0 Then Exit Sub
+            strItem(8) = NewKeyCode
 
-            WriteRowToDataGridView(str)
+            WriteRowToDataGridView(strItem)
 
         Catch ex As Exception
         End Try
@@ -460,7 +460,7 @@ Public Class frmMain
             For j As Byte = 1 To 9
                 .Rows(i).Cells(j).Value = arrItem(j - 1)
             Next
-            If arrItem(2) = str2 Then .Rows(i).DefaultCellStyle.ForeColor = DisabledColor
+            If arrItem(2) = strDisabled Then .Rows(i).DefaultCellStyle.ForeColor = DisabledColor
         End With
 
     End Sub
@@ -481,7 +481,7 @@ Public Class frmMain
             If Not strTitle = "" Then
                 Dim strHotkey As String = Convert.ToString(row.Cells(2).Value)  '写入注册表时只写入Hotkey不写入热键ID
                 Dim strStatus As String = Convert.ToString(row.Cells(3).Value)
-                If strStatus = str1 Then
+                If strStatus = strEnabled Then
                     strStatus = "Enabled"
                 Else
                     strStatus = "Disabled"
@@ -507,7 +507,7 @@ Public Class frmMain
             ' The status changes only if the system accepted the unregister. The atom is kept, so
             ' Enable can reuse the same ID.
             If UnregisterHotKey(Me.Handle, HotkeyID) Then
-                row.Cells(colStatusTB.Index).Value = str2
+                row.Cells(colStatusTB.Index).Value = strDisabled
                 row.DefaultCellStyle.ForeColor = DisabledColor
 
                 SetControlStatus()
@@ -528,7 +528,7 @@ Public Class frmMain
             ' Modifiers come from the hotkey text and the key code from the hidden column. For
             ' example, "Ctrl+Shift+F12" with key code 123 registers modifiers 6 and key 123.
             If RegisterHotKey(Me.Handle, HotkeyID, modifier, CInt(keycode)) Then
-                row.Cells(colStatusTB.Index).Value = str1
+                row.Cells(colStatusTB.Index).Value = strEnabled
                 row.DefaultCellStyle.ForeColor = SystemColors.ControlText
 
                 SetControlStatus()
@@ -540,7 +540,7 @@ Public Class frmMain
     End Sub
 
     Private Sub biRemove_Click(sender As Object, e As EventArgs) Handles biRemove.Click
-        If MessageBox.Show(str3, AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+        If MessageBox.Show(strRemoveConfirm, AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
                 Dim HotkeyID As Integer = Convert.ToInt32(dgvxHotkey.SelectedRows(0).Cells(colHotkeyIDTB.Index).Value)
                 FullRemoveHotkey(HotkeyID)
@@ -555,7 +555,7 @@ Public Class frmMain
     End Sub
 
     Private Sub biRemoveAll_Click(sender As Object, e As EventArgs) Handles biRemoveAll.Click
-        If MessageBox.Show(str4, AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+        If MessageBox.Show(strRemoveAllConfirm, AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
                 For Each row As DataGridViewRow In dgvxHotkey.Rows
                     Dim HotkeyID As Integer = Convert.ToInt32(row.Cells(colHotkeyIDTB.Index).Value)
@@ -578,13 +578,13 @@ Public Class frmMain
 
     '编辑状态栏的鼠标单击事件(自动弹出创建编辑对话框)
     Private Sub tbHotkey_MouseClick(sender As Object, e As MouseEventArgs) Handles tbHotkey.MouseClick
-        Dim str As String = tbHotkey.Text
+        Dim strOldHotkey As String = tbHotkey.Text
         tbHotkey.Text = ""
         NewHotKeys = ""
         Dim objHotkey As New frmHotkey
         objHotkey.ShowDialog()
         If NewHotKeys = "" Then
-            tbHotkey.Text = str
+            tbHotkey.Text = strOldHotkey
         Else
             tbHotkey.Text = NewHotKeys
             dgvxHotkey.Focus()
@@ -614,7 +614,7 @@ Public Class frmMain
                     ' NewKeyCode holds whatever the last hotkey dialog set. Disabled rows have nothing
                     ' registered, so for them only the text and the key code change.
                     row.Cells(colKeyCodeTB.Index).Value = NewKeyCode
-                    If row.Cells(colStatusTB.Index).Value = str1 Then
+                    If row.Cells(colStatusTB.Index).Value = strEnabled Then
                         Dim HotkeyID As Integer = Convert.ToInt32(row.Cells(colHotkeyIDTB.Index).Value)
                         ' The same ID is reused, so the old binding is released before the new one
                         ' is registered. A combination that can't be registered leaves the row disabled.
@@ -622,7 +622,7 @@ Public Class frmMain
                         Application.DoEvents()
                         Dim modifier As Integer = GetModifiers(Convert.ToString(row.Cells(colHotkeyTB.Index).Value))
                         If RegisterHotKey(Me.Handle, HotkeyID, modifier, NewKeyCode) = 0 Then
-                            row.Cells(colStatusTB.Index).Value = str2
+                            row.Cells(colStatusTB.Index).Value = strDisabled
                             row.DefaultCellStyle.ForeColor = DisabledColor
                             SetControlStatus()
                         End If
@@ -760,7 +760,7 @@ Public Class frmMain
                 ' MultiSelect is off, so SelectedRows(0) is the one selected row.
                 Dim row As DataGridViewRow = dgvxHotkey.SelectedRows(0)
                 Dim blnRegistered As Boolean
-                If Convert.ToString(row.Cells(colStatusTB.Index).Value) = str1 Then
+                If Convert.ToString(row.Cells(colStatusTB.Index).Value) = strEnabled Then
                     blnRegistered = True
                 Else
                     blnRegistered = False

@@ -26,15 +26,15 @@ Public Class frmProperty2
     Private Sub btnXResetAll_Click(sender As Object, e As EventArgs) Handles btnXResetAll.Click
         If MessageBox.Show(Me, "请先关闭所有正在运行的Edge浏览器，否则可能会删除失败或导致数据损坏。是否继续删除？",
                            My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            Dim arrStr As ArrayList
+            Dim arrScripts As ArrayList
             Me.UseWaitCursor = True
             ' Lets the wait cursor paint before the scripts block the UI thread.
             Application.DoEvents()
-            arrStr = New ArrayList
-            arrStr.Add("Remove-Item $env:LOCALAPPDATA\Packages\Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy -Recurse -Force")
-            arrStr.Add("Remove-AppxPackage (Get-AppxPackage *Microsoft.MicrosoftEdge* -AllUsers).PackageFullName")
+            arrScripts = New ArrayList
+            arrScripts.Add("Remove-Item $env:LOCALAPPDATA\Packages\Microsoft-MicrosoftEdge-Installer_cw5n1h2txyewy -Recurse -Force")
+            arrScripts.Add("Remove-AppxPackage (Get-AppxPackage *Microsoft.MicrosoftEdge* -AllUsers).PackageFullName")
             Try
-                For Each psScript As String In arrStr
+                For Each psScript As String In arrScripts
                     W10MPCL.Powershell.RunPowershellScript(psScript)
                     ' Blocks the UI thread for half a second after each script.
                     Threading.Thread.Sleep(500)
