@@ -452,11 +452,11 @@ Public Class frmMain
             End If
 
             If ico IsNot Nothing Then
-                .Rows(i).Cells(0).Value = ico
+                .Rows(i).Cells(colImage.Index).Value = ico
             End If
             ' Cell j holds item j-1 because cell 0 is the icon column. The designer column order
-            ' must keep this mapping, since WriteHotkeyItemsToRegistry reads cells 1 to 9 the same
-            ' way.
+            ' must keep this mapping, since WriteHotkeyItemsToRegistry reads the items back by
+            ' their columns.
             For j As Byte = 1 To 9
                 .Rows(i).Cells(j).Value = arrItem(j - 1)
             Next
@@ -477,21 +477,21 @@ Public Class frmMain
         Application.DoEvents()
 
         For Each row As DataGridViewRow In dgvxHotkey.Rows
-            Dim strTitle As String = Convert.ToString(row.Cells(1).Value)
+            Dim strTitle As String = Convert.ToString(row.Cells(colTitleTB.Index).Value)
             If Not strTitle = "" Then
-                Dim strHotkey As String = Convert.ToString(row.Cells(2).Value)  '写入注册表时只写入Hotkey不写入热键ID
-                Dim strStatus As String = Convert.ToString(row.Cells(3).Value)
+                Dim strHotkey As String = Convert.ToString(row.Cells(colHotkeyTB.Index).Value)  '写入注册表时只写入Hotkey不写入热键ID
+                Dim strStatus As String = Convert.ToString(row.Cells(colStatusTB.Index).Value)
                 If strStatus = strEnabled Then
                     strStatus = "Enabled"
                 Else
                     strStatus = "Disabled"
                 End If
-                Dim strPath As String = Convert.ToString(row.Cells(4).Value)
-                Dim strArg As String = Convert.ToString(row.Cells(5).Value)
-                Dim strIconPath As String = Convert.ToString(row.Cells(6).Value)
-                Dim strIconIndex As String = Convert.ToString(row.Cells(7).Value)
-                Dim strHotkeyID As String = Convert.ToString(row.Cells(8).Value)
-                Dim strKeyCode As String = Convert.ToString(row.Cells(9).Value)
+                Dim strPath As String = Convert.ToString(row.Cells(colPathTB.Index).Value)
+                Dim strArg As String = Convert.ToString(row.Cells(colArgTB.Index).Value)
+                Dim strIconPath As String = Convert.ToString(row.Cells(colIconPathTB.Index).Value)
+                Dim strIconIndex As String = Convert.ToString(row.Cells(colIconIndexTB.Index).Value)
+                Dim strHotkeyID As String = Convert.ToString(row.Cells(colHotkeyIDTB.Index).Value)
+                Dim strKeyCode As String = Convert.ToString(row.Cells(colKeyCodeTB.Index).Value)
 
                 WriteHotkeyItemToRegistry(strTitle, strHotkey, strStatus, strPath, strArg, strIconPath, strIconIndex, strHotkeyID, strKeyCode)
             End If
