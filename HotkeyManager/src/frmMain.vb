@@ -253,7 +253,7 @@ Public Class frmMain
     Private Sub biAddFile_Click(sender As Object, e As EventArgs) Handles biAddFile.Click
         Try
 
-            OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString
+            OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
             OpenFileDialog1.FileName = ""
             ' Picking a .lnk keeps the shortcut's own path, so the shortcut file is launched
             ' rather than its target.
@@ -271,7 +271,7 @@ Public Class frmMain
 
     Private Sub biAddFolder_Click(sender As Object, e As EventArgs) Handles biAddFolder.Click
         Try
-            FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Personal).ToString
+            FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             If FolderBrowserDialog1.ShowDialog = DialogResult.OK Then
                 Dim strFileName As String = FolderBrowserDialog1.SelectedPath
                 Dim strFolderName As String = GetFileFolderDisplayName(strFileName)
@@ -664,8 +664,7 @@ Public Class frmMain
             ' own ID and no two rows share one. The atom value is the ID given to RegisterHotKey.
             ' A 0 from either step makes the function return 0; the atom of a failed registration
             ' is deleted again.
-            Dim g As Guid = Guid.NewGuid
-            Dim HotkeyID As Integer = GlobalAddAtom(g.ToString)
+            Dim HotkeyID As Integer = GlobalAddAtom(Guid.NewGuid.ToString)
             If Not HotkeyID = 0 Then
                 Dim modifier As Integer = GetModifiers(Hotkeys)
                 If RegisterHotKey(Me.Handle, HotkeyID, modifier, KeyCode) Then

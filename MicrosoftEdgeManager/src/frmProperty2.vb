@@ -5,9 +5,8 @@ Public Class frmProperty2
 
     Private Sub btnXFavoriteDir_Click(sender As Object, e As EventArgs) Handles btnXFavoriteDir.Click
         FolderBrowserDialog1.Description = My.Application.Info.Title
-        Dim ret As DialogResult = FolderBrowserDialog1.ShowDialog()
         ' Cancel leaves the previously chosen folder unchanged.
-        If ret = Windows.Forms.DialogResult.OK Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txbFavoriteDir.Text = FolderBrowserDialog1.SelectedPath
         End If
     End Sub
